@@ -35,10 +35,6 @@ Public Class BegehungDataServiceTests
         m_Recorder = DirectCast(PlugInManager.Instance.LoadPlugIn(GetType(RecordingPlugIn)), RecordingPlugIn)
     End Sub
 
-    Private Function ReceivedKeys() As String()
-        Return m_Recorder.Received.Select(Function(item) item.Item2).ToArray()
-    End Function
-
     <Fact>
     Public Sub LaterInstancesReuseTheFirstBinding()
         Dim provider = BegehungDataProvider.Instance
@@ -48,7 +44,7 @@ Public Class BegehungDataServiceTests
         later.XMLDocChanged(New XMLDoc())
 
         Assert.Same(provider, BegehungDataProvider.Instance)
-        Assert.Equal({"Begehung", "Raum"}, ReceivedKeys())
+        Assert.Equal({"Begehung", "Raum"}, m_Recorder.Received.Select(Function(item) item.Item2))
     End Sub
 
     <Fact>

@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The control in a shown form, as the program that checks an RG out or in shows it. Mono on
 ''' Linux reports no drive as Removable, so the drive list stays empty here.
@@ -12,9 +10,6 @@ Public Class ucCheckoutTests
     Private ReadOnly m_Started As New List(Of Action)
 
     Public Sub New()
-        BegehungMain.RGDataPath = Path.GetTempPath()
-        BegehungMain.RGOfflineAppFolder = Path.GetTempPath()
-        BegehungMain.RGOfflineAppPath = Path.Combine(Path.GetTempPath(), "RGOffline.exe")
         m_Form.Controls.Add(m_Control)
         m_Form.Show()
         Application.DoEvents()
