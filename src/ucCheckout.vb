@@ -110,17 +110,20 @@ Public Class ucCheckout
                 End Sub)
     End Sub
     Private Sub cmdCheckOutFolder_Click(sender As Object, e As EventArgs) Handles cmdCheckOutFolder.Click
-        Dim fbd As New FolderBrowserDialog
-        fbd.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        If fbd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            m_start(Sub()
-                        If m_CheckIn Then
-                            m_CheckoutHelper.CopyRGOfflineDataFromFolder(fbd.SelectedPath)
-                        Else
-                            m_CheckoutHelper.CopyRGofflineSystemToFolder(fbd.SelectedPath)
-                        End If
-                    End Sub)
-        End If
+        Using fbd As New FolderBrowserDialog
+            fbd.SelectedPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+            If fbd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                ' The start action may run after the dialog is disposed, so it takes the path read here.
+                Dim selectedPath As String = fbd.SelectedPath
+                m_start(Sub()
+                            If m_CheckIn Then
+                                m_CheckoutHelper.CopyRGOfflineDataFromFolder(selectedPath)
+                            Else
+                                m_CheckoutHelper.CopyRGofflineSystemToFolder(selectedPath)
+                            End If
+                        End Sub)
+            End If
+        End Using
     End Sub
 
     Private Sub cmdAbort_Click(sender As Object, e As EventArgs) Handles cmdAbort.Click
