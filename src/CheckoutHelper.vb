@@ -51,7 +51,7 @@ Public Class CheckoutHelper
     ''' Only drives that report Removable are listed. Drives that report Fixed are left out.
     ''' </summary>
     Public Function GetRemoveableDrives() As List(Of DriveInfo)
-        Dim drives = From drive In DriveInfo.GetDrives() Select drive Where drive.DriveType = DriveType.Removable
+        Dim drives = From drive In DriveInfo.GetDrives() Where drive.DriveType = DriveType.Removable
         Return drives.ToList()
     End Function
 
@@ -114,7 +114,7 @@ Public Class CheckoutHelper
         ' If copying subdirectories, copy them and their contents to new location.
         Dim dir As New DirectoryInfo(sourceDirName)
         If Not dir.Exists Then
-            Throw New DirectoryNotFoundException(Convert.ToString("Source directory does not exist or could not be found: ") & sourceDirName)
+            Throw New DirectoryNotFoundException("Source directory does not exist or could not be found: " & sourceDirName)
         End If
 
         ' Subfolders are listed before the destination is created, so a destination inside the
