@@ -14,18 +14,18 @@ Public Class ElementeTempEdit
         ' Add any initialization after the InitializeComponent() call.
     End Sub
 
-    Private Sub TemplateObjectTree_Loaded(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles Me.Loaded
+    Private Sub ElementeTempEdit_Loaded(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         ' Tree virtualization is switched off, so every item container is created, not only the
         ' visible ones.
         VirtualizingPanel.SetIsVirtualizing(Me.trvTemplates.TreeView, False)
-        Dim dm = CType(DOX.Framework.Core.DOXRegionManager.FindRegionManager(Me), DOX.Framework.Core.DOXRegionManager)
+        Dim regionManager = DOX.Framework.Core.DOXRegionManager.FindRegionManager(Me)
         ' With no region manager found, the tree stays without a view model.
-        If dm Is Nothing = False Then
+        If regionManager IsNot Nothing Then
             ' Loaded can fire more than once, so only the first resolved view model is kept.
             If Me.trvTemplates.ViewModel Is Nothing Then
-                Dim x = dm.AppSpace.UnityContainer.Resolve(Of DOX.Framework.Core.TemplateObjectTreeViewModel)()
-                Me.trvTemplates.ViewModel = x
-                Me.DataContext = x
+                Dim viewModel = regionManager.AppSpace.UnityContainer.Resolve(Of DOX.Framework.Core.TemplateObjectTreeViewModel)()
+                Me.trvTemplates.ViewModel = viewModel
+                Me.DataContext = viewModel
             End If
         End If
     End Sub
