@@ -22,9 +22,8 @@ Public Class ElementeTempl
         Try
             Me.ElementHost1.Dock = DockStyle.Fill
             Me.ElementHost1.Visible = True
-            Dim edit As New ElementeTempEdit
             ' Replaces the Nothing child set by the designer.
-            Me.ElementHost1.Child = edit
+            Me.ElementHost1.Child = New ElementeTempEdit
 
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(ElementeTempl), " " & vbNewLine & ex.Message, ex)
