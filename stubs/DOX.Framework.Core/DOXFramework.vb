@@ -16,10 +16,6 @@ Public Class DOXRegionManager
 
     Public Property AppSpace As AppSpace
 
-    Public Shared Sub SetRegionManager(element As DependencyObject, value As DOXRegionManager)
-        element.SetValue(RegionManagerProperty, value)
-    End Sub
-
     ''' <summary>
     ''' Walks up from the element to the first one with a region manager set; Nothing when none is.
     ''' </summary>
